@@ -80,7 +80,7 @@ Public Class frmRegex
         If mnuRealTimeMatching.Checked Then TryForMatch()
     End Sub
 
-    Private Sub txtSubject_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txtSubject_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtSubject.TextChanged
         Dim oldss As Integer
         ' TryForMatch moves the selection to the first match, so the caret is put back where the
         ' user was typing.
