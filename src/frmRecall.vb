@@ -19,7 +19,7 @@ Public Class frmRecall
             ' This is a case-sensitive match on the last six characters, so "C:\Data\abc.regex" is
             ' listed as "abc".
             If strFile.Substring(strFile.Length - 6, 6) = ".regex" Then
-                strFile = strFile.Substring(strFile.LastIndexOf("\") + 1)
+                strFile = IO.Path.GetFileName(strFile)
                 ListBox1.Items.Add(strFile.Substring(0, strFile.Length - 6))
             End If
         Next
