@@ -1,0 +1,98 @@
+' Drives the real forms: each test body runs on a thread of its own, and the modal dialogs that
+' the program opens are answered from the test through a timer that ticks inside their loop.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+Module Ui
+    Sub Run(ByVal body As Action)
+        Dim failure As Exception = Nothing
+        Dim thread As New Threading.Thread(Sub()
+                                               Try
+                                                   body()
+                                               Catch ex As Exception
+                                                   failure = ex
+                                               End Try
+                                           End Sub)
+        thread.SetApartmentState(Threading.ApartmentState.STA)
+        thread.Start()
+        thread.Join()
+        If failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(failure).Throw()
+    End Sub
+
+    ''' <summary>
+    ''' Shows frmRegex as Main does, so that its Load runs.
+    ''' </summary>
+    Function Open() As frmRegex
+        Dim form As New frmRegex
+        form.Show()
+        Application.DoEvents()
+        Return form
+    End Function
+
+    ''' <summary>
+    ''' Runs action and hands each modal dialog it opens, in turn, to the next answer, which must
+    ''' close it. A dialog beyond the answers is closed and fails the test, as does a missing one.
+    ''' </summary>
+    Sub Answer(ByVal action As Action, ByVal ParamArray answers() As Action(Of Form))
+        Dim seen As New List(Of Form)
+        Dim unexpected As String = Nothing
+        Dim tick As New System.Windows.Forms.Timer With {.Interval = 50}
+        AddHandler tick.Tick, Sub()
+                                  For Each dialog As Form In Application.OpenForms
+                                      If dialog.Modal AndAlso dialog.Visible AndAlso Not seen.Contains(dialog) Then
+                                          seen.Add(dialog)
+                                          If seen.Count <= answers.Length Then
+                                              answers(seen.Count - 1)(dialog)
+                                          Else
+                                              unexpected = dialog.Text
+                                              dialog.Close()
+                                          End If
+                                          Exit For
+                                      End If
+                                  Next
+                              End Sub
+        tick.Start()
+        Try
+            action()
+        Finally
+            tick.Dispose()
+        End Try
+        Assert.True(unexpected Is Nothing, "unexpected dialog: " & unexpected)
+        Assert.True(seen.Count = answers.Length, "dialogs opened: " & seen.Count)
+    End Sub
+
+    ''' <summary>
+    ''' The text of a message box, which Mono paints rather than holding in a control.
+    ''' </summary>
+    Function MessageText(ByVal box As Form) As String
+        Return box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box)
+    End Function
+
+    ''' <summary>
+    ''' Types text into an input box and presses OK.
+    ''' </summary>
+    Function Reply(ByVal text As String) As Action(Of Form)
+        Return Sub(box)
+                   For Each c As Control In box.Controls
+                       If TypeOf c Is TextBox Then c.Text = text
+                   Next
+                   CType(box.AcceptButton, Button).PerformClick()
+               End Sub
+    End Function
+
+    Sub Raise(ByVal target As Control, ByVal handlerName As String, ByVal e As EventArgs)
+        GetType(Control).GetMethod(handlerName, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, New Object() {e})
+    End Sub
+
+    Function Nodes(ByVal tree As TreeView) As List(Of String)
+        Dim texts As New List(Of String)
+        AddNodes(tree.Nodes, texts)
+        Return texts
+    End Function
+
+    Private Sub AddNodes(ByVal level As TreeNodeCollection, ByVal texts As List(Of String))
+        For Each node As TreeNode In level
+            texts.Add(node.Text)
+            AddNodes(node.Nodes, texts)
+        Next
+    End Sub
+End Module
