@@ -6,8 +6,7 @@ Public Class Timer
     Private watch As New System.Diagnostics.Stopwatch
 
     Public Sub Create()
-        watch.Reset()
-        watch.Start()
+        watch.Restart()
     End Sub
 
     Public Sub Kill()

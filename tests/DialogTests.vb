@@ -1,106 +1,80 @@
 Public Class DialogTests
     <Fact>
     Sub ReplaceShowsTheReplacedText()
-        Run(Sub()
-                Using form = Open()
-                    form.txtSubject.Text = "joe@example and ann@test"
-                    form.txtRegex.Text = "(\w+)@(\w+)"
-                    Dim title As String = Nothing, result As String = Nothing
-                    Answer(AddressOf form.cmdReplace.PerformClick, Reply("$2 at $1"), Sub(shown)
-                                                                                          title = shown.Text
-                                                                                          result = CType(shown, frmShow).txtResults.Text
-                                                                                          shown.Close()
-                                                                                      End Sub)
-                    Assert.Equal("Results Of Replacement", title)
-                    Assert.Equal("example at joe and test at ann", result)
-                End Using
+        Run(Sub(form)
+                form.txtSubject.Text = "joe@example and ann@test"
+                form.txtRegex.Text = "(\w+)@(\w+)"
+                Dim shown As frmShow = LastDialog(AddressOf form.cmdReplace.PerformClick, Reply("$2 at $1"))
+                Assert.Equal("Results Of Replacement", shown.Text)
+                Assert.Equal("example at joe and test at ann", shown.txtResults.Text)
             End Sub)
     End Sub
 
     <Fact>
     Sub SplitShowsOnePieceALine()
-        Run(Sub()
-                Using form = Open()
-                    form.txtSubject.Text = "a, b ,c"
-                    form.txtRegex.Text = "\s*,\s*"
-                    Dim title As String = Nothing, result As String = Nothing
-                    Answer(AddressOf form.cmdSplit.PerformClick, Sub(shown)
-                                                                     title = shown.Text
-                                                                     result = CType(shown, frmShow).txtResults.Text
-                                                                     shown.Close()
-                                                                 End Sub)
-                    Assert.Equal("Results Of Split", title)
-                    Assert.Equal({"a", "b", "c", ""}, result.Split({vbCrLf}, StringSplitOptions.None))
-                End Using
+        Run(Sub(form)
+                form.txtSubject.Text = "a, b ,c"
+                form.txtRegex.Text = "\s*,\s*"
+                Dim shown As frmShow = LastDialog(AddressOf form.cmdSplit.PerformClick)
+                Assert.Equal("Results Of Split", shown.Text)
+                Assert.Equal({"a", "b", "c", ""}, shown.txtResults.Text.Split({vbCrLf}, StringSplitOptions.None))
             End Sub)
     End Sub
 
     <Fact>
     Sub AnEmptyFieldIsReportedAndNothingIsShown()
-        Run(Sub()
-                Using form = Open()
-                    Dim messages As New List(Of String)
-                    Dim note As Action(Of Form) = Sub(box)
-                                                      messages.Add(MessageText(box))
-                                                      box.Close()
-                                                  End Sub
-                    Answer(AddressOf form.cmdReplace.PerformClick, note)
-                    form.txtRegex.Text = "a"
-                    Answer(AddressOf form.cmdSplit.PerformClick, note)
-                    Assert.Equal({"Please create a regular expression first!", "Please enter a target string to search in first!"}, messages)
-                End Using
+        Run(Sub(form)
+                Assert.Equal("Please create a regular expression first!", MessageText(LastDialog(AddressOf form.cmdReplace.PerformClick)))
+                form.txtRegex.Text = "a"
+                Assert.Equal("Please enter a target string to search in first!", MessageText(LastDialog(AddressOf form.cmdSplit.PerformClick)))
             End Sub)
     End Sub
 
     <Fact>
     Sub SaveAndRecallRestorePatternTargetAndOptions()
-        Run(Sub()
-                Using form = Open()
-                    Dim folder = DataFolder()
-                    form.txtSubject.Text = "joe@example and ann@test"
-                    form.txtRegex.Text = "(\w+)@(\w+)"
-                    form.chkInsensitive.Checked = True
-                    form.chkDotAll.Checked = True
-                    Save(form, "emails")
-                    Assert.Equal("REOPTS=9", IO.File.ReadAllLines(folder & "emails.regex")(0))
+        Run(Sub(form)
+                Dim folder = DataFolder()
+                form.txtSubject.Text = "joe@example and ann@test"
+                form.txtRegex.Text = "(\w+)@(\w+)"
+                form.chkInsensitive.Checked = True
+                form.chkDotAll.Checked = True
+                Save(form, "emails")
+                Assert.Equal("REOPTS=9", IO.File.ReadAllLines(folder & "emails.regex")(0))
 
-                    form.mnuNew.PerformClick()
-                    Dim listed As Object() = Nothing
-                    Answer(AddressOf form.MenuItem6.PerformClick, Sub(recall)
-                                                                      Dim list = CType(recall, frmRecall).ListBox1
-                                                                      listed = list.Items.Cast(Of Object).ToArray()
-                                                                      list.SelectedIndex = 0
-                                                                      Raise(list, "OnDoubleClick", EventArgs.Empty)
-                                                                  End Sub)
-                    Assert.Equal({"emails"}, listed)
-                    Assert.Equal("(\w+)@(\w+)", form.txtRegex.Text)
-                    Assert.Equal("joe@example and ann@test", form.txtSubject.Text)
-                    Assert.Equal({True, False, False, True}, {form.chkInsensitive.Checked, form.chkExtended.Checked, form.chkMultiline.Checked, form.chkDotAll.Checked})
-                    Assert.Equal("Matches (2 total)", form.treeMatches.Nodes(0).Text)
-                End Using
+                form.mnuNew.PerformClick()
+                Dim listed As Object() = Nothing
+                Answer(AddressOf form.MenuItem6.PerformClick, Sub(recall)
+                                                                  Dim list = CType(recall, frmRecall).ListBox1
+                                                                  listed = list.Items.Cast(Of Object).ToArray()
+                                                                  list.SelectedIndex = 0
+                                                                  Raise(list, "OnDoubleClick", EventArgs.Empty)
+                                                              End Sub)
+                Assert.Equal({"emails"}, listed)
+                Assert.Equal("(\w+)@(\w+)", form.txtRegex.Text)
+                Assert.Equal("joe@example and ann@test", form.txtSubject.Text)
+                Assert.Equal({True, False, False, True}, {form.chkInsensitive.Checked, form.chkExtended.Checked, form.chkMultiline.Checked, form.chkDotAll.Checked})
+                Assert.Equal("Matches (2 total)", form.treeMatches.Nodes(0).Text)
             End Sub)
     End Sub
 
     <Fact>
     Sub DeleteKeyRemovesTheSavedFile()
-        Run(Sub()
-                Using form = Open()
-                    Dim folder = DataFolder()
-                    form.txtRegex.Text = "x"
-                    Save(form, "gone")
-                    form.mnuNew.PerformClick()
-                    Dim left As Integer = -1
-                    Answer(AddressOf form.MenuItem6.PerformClick, Sub(recall)
-                                                                      Dim list = CType(recall, frmRecall).ListBox1
-                                                                      list.SelectedIndex = 0
-                                                                      Raise(list, "OnKeyUp", New KeyEventArgs(Keys.Delete))
-                                                                      left = list.Items.Count
-                                                                      recall.Close()
-                                                                  End Sub)
-                    Assert.Equal(0, left)
-                    Assert.False(IO.File.Exists(folder & "gone.regex"))
-                    Assert.Equal("", form.txtRegex.Text)
-                End Using
+        Run(Sub(form)
+                Dim folder = DataFolder()
+                form.txtRegex.Text = "x"
+                Save(form, "gone")
+                form.mnuNew.PerformClick()
+                Dim left As Integer = -1
+                Answer(AddressOf form.MenuItem6.PerformClick, Sub(recall)
+                                                                  Dim list = CType(recall, frmRecall).ListBox1
+                                                                  list.SelectedIndex = 0
+                                                                  Raise(list, "OnKeyUp", New KeyEventArgs(Keys.Delete))
+                                                                  left = list.Items.Count
+                                                                  recall.Close()
+                                                              End Sub)
+                Assert.Equal(0, left)
+                Assert.False(IO.File.Exists(folder & "gone.regex"))
+                Assert.Equal("", form.txtRegex.Text)
             End Sub)
     End Sub
 
@@ -113,11 +87,6 @@ Public Class DialogTests
     End Function
 
     Private Shared Sub Save(ByVal form As frmRegex, ByVal name As String)
-        Dim message As String = Nothing
-        Answer(AddressOf form.MenuItem5.PerformClick, Reply(name), Sub(box)
-                                                                       message = MessageText(box)
-                                                                       box.Close()
-                                                                   End Sub)
-        Assert.Equal("Successfully Saved Regular Expression", message)
+        Assert.Equal("Successfully Saved Regular Expression", MessageText(LastDialog(AddressOf form.MenuItem5.PerformClick, Reply(name))))
     End Sub
 End Class

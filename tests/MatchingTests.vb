@@ -4,143 +4,117 @@ Public Class MatchingTests
 
     <Fact>
     Sub StartShowsAnEmptyTree()
-        Run(Sub()
-                Using form = Open()
-                    Assert.Equal({"Matches"}, Nodes(form.treeMatches))
-                End Using
+        Run(Sub(form)
+                Assert.Equal({"Matches"}, Nodes(form.treeMatches))
             End Sub)
     End Sub
 
     <Fact>
     Sub PatternEditListsMatchesAndGroupsAndSelectsTheFirst()
-        Run(Sub()
-                Using form = Open()
-                    form.txtSubject.Text = Target
-                    form.txtRegex.Text = Emails
-                    Assert.Equal({"Matches (2 total)",
-                                  "Match 1", "2 Submatches",
-                                  "Submatch 1", "Start: 0", "Length: 3", "joe",
-                                  "Submatch 2", "Start: 4", "Length: 7", "example", "joe@example",
-                                  "Match 2", "2 Submatches",
-                                  "Submatch 1", "Start: 16", "Length: 3", "ann",
-                                  "Submatch 2", "Start: 20", "Length: 4", "test", "ann@test"},
-                                 Nodes(form.treeMatches))
-                    Assert.Equal("joe@example", form.txtSubject.SelectedText)
-                End Using
+        Run(Sub(form)
+                form.txtSubject.Text = Target
+                form.txtRegex.Text = Emails
+                Assert.Equal({"Matches (2 total)",
+                              "Match 1", "2 Submatches",
+                              "Submatch 1", "Start: 0", "Length: 3", "joe",
+                              "Submatch 2", "Start: 4", "Length: 7", "example", "joe@example",
+                              "Match 2", "2 Submatches",
+                              "Submatch 1", "Start: 16", "Length: 3", "ann",
+                              "Submatch 2", "Start: 20", "Length: 4", "test", "ann@test"},
+                             Nodes(form.treeMatches))
+                Assert.Equal("joe@example", form.txtSubject.SelectedText)
             End Sub)
     End Sub
 
     <Fact>
     Sub TargetEditRematches()
-        Run(Sub()
-                Using form = Open()
-                    form.txtRegex.Text = Emails
-                    form.txtSubject.Text = Target
-                    Assert.Equal("Matches (2 total)", form.treeMatches.Nodes(0).Text)
-                End Using
+        Run(Sub(form)
+                form.txtRegex.Text = Emails
+                form.txtSubject.Text = Target
+                Assert.Equal("Matches (2 total)", form.treeMatches.Nodes(0).Text)
             End Sub)
     End Sub
 
     <Fact>
     Sub CaseInsensitiveBoxAddsAndRemovesItsFlag()
-        Run(Sub()
-                Using form = Open()
-                    form.txtSubject.Text = "abc"
-                    form.txtRegex.Text = "ABC"
-                    Assert.Equal({"Matches"}, Nodes(form.treeMatches))
-                    form.chkInsensitive.Checked = True
-                    Assert.Equal("Matches (1 total)", form.treeMatches.Nodes(0).Text)
-                    form.chkInsensitive.Checked = False
-                    Assert.Equal({"Matches"}, Nodes(form.treeMatches))
-                End Using
+        Run(Sub(form)
+                form.txtSubject.Text = "abc"
+                form.txtRegex.Text = "ABC"
+                Assert.Equal({"Matches"}, Nodes(form.treeMatches))
+                form.chkInsensitive.Checked = True
+                Assert.Equal("Matches (1 total)", form.treeMatches.Nodes(0).Text)
+                form.chkInsensitive.Checked = False
+                Assert.Equal({"Matches"}, Nodes(form.treeMatches))
             End Sub)
     End Sub
 
     <Fact>
     Sub NextAndFirstMatchMoveTheSelection()
-        Run(Sub()
-                Using form = Open()
-                    form.txtSubject.Text = Target
-                    form.txtRegex.Text = Emails
-                    form.cmdNextMatch.PerformClick()
-                    Assert.Equal("ann@test", form.txtSubject.SelectedText)
-                    form.cmdFirstMatch.PerformClick()
-                    Assert.Equal("joe@example", form.txtSubject.SelectedText)
-                End Using
+        Run(Sub(form)
+                form.txtSubject.Text = Target
+                form.txtRegex.Text = Emails
+                form.cmdNextMatch.PerformClick()
+                Assert.Equal("ann@test", form.txtSubject.SelectedText)
+                form.cmdFirstMatch.PerformClick()
+                Assert.Equal("joe@example", form.txtSubject.SelectedText)
             End Sub)
     End Sub
 
     <Fact>
     Sub NewRegexClearsEverything()
-        Run(Sub()
-                Using form = Open()
-                    form.txtSubject.Text = Target
-                    form.txtRegex.Text = Emails
-                    form.chkMultiline.Checked = True
-                    form.mnuNew.PerformClick()
-                    Assert.Equal("", form.txtRegex.Text)
-                    Assert.Equal("", form.txtSubject.Text)
-                    Assert.False(form.chkMultiline.Checked)
-                    Assert.Equal({"Matches"}, Nodes(form.treeMatches))
-                End Using
+        Run(Sub(form)
+                form.txtSubject.Text = Target
+                form.txtRegex.Text = Emails
+                form.chkMultiline.Checked = True
+                form.mnuNew.PerformClick()
+                Assert.Equal("", form.txtRegex.Text)
+                Assert.Equal("", form.txtSubject.Text)
+                Assert.False(form.chkMultiline.Checked)
+                Assert.Equal({"Matches"}, Nodes(form.treeMatches))
             End Sub)
     End Sub
 
     <Fact>
     Sub WithoutRealTimeMatchingAPatternEditLeavesTheTree()
-        Run(Sub()
-                Using form = Open()
-                    form.txtSubject.Text = Target
-                    form.mnuRealTimeMatching.PerformClick()
-                    form.txtRegex.Text = Emails
-                    Assert.Equal({"Matches"}, Nodes(form.treeMatches))
-                End Using
+        Run(Sub(form)
+                form.txtSubject.Text = Target
+                form.mnuRealTimeMatching.PerformClick()
+                form.txtRegex.Text = Emails
+                Assert.Equal({"Matches"}, Nodes(form.treeMatches))
             End Sub)
     End Sub
 
     <Fact>
     Sub BadPatternRaisesABalloonThatTheNextEditRemoves()
-        Run(Sub()
-                Using form = Open()
-                    form.txtSubject.Text = Target
-                    form.txtRegex.Text = Emails & "["
-                    Dim parserMessage = Assert.Throws(Of ArgumentException)(Function() New Text.RegularExpressions.Regex(Emails & "[")).Message
-                    Dim balloon = GetType(frmRegex).GetField("b", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(form)
-                    Dim tip As ToolTip = Field(balloon, "tip")
-                    Assert.Equal("Bad Regular Expression", tip.ToolTipTitle)
-                    Assert.Equal(ToolTipIcon.Error, tip.ToolTipIcon)
-                    Assert.True(tip.IsBalloon)
-                    Dim window As Control = Field(tip, "tooltip_window")
-                    Assert.True(window.Visible)
-                    Assert.Equal(parserMessage, window.Text)
-                    Assert.Equal({"Matches"}, Nodes(form.treeMatches))
+        Run(Sub(form)
+                form.txtSubject.Text = Target
+                form.txtRegex.Text = Emails & "["
+                Dim parserMessage = Assert.Throws(Of ArgumentException)(Function() New Text.RegularExpressions.Regex(Emails & "[")).Message
+                Dim balloon = NonPublic(form, "b")
+                Dim tip As ToolTip = NonPublic(balloon, "tip")
+                Assert.Equal("Bad Regular Expression", tip.ToolTipTitle)
+                Assert.Equal(ToolTipIcon.Error, tip.ToolTipIcon)
+                Assert.True(tip.IsBalloon)
+                Dim window As Control = NonPublic(tip, "tooltip_window")
+                Assert.True(window.Visible)
+                Assert.Equal(parserMessage, window.Text)
+                Assert.Equal({"Matches"}, Nodes(form.treeMatches))
 
-                    form.txtRegex.Text = Emails
-                    Assert.False(window.Visible)
-                    Assert.Equal("Matches (2 total)", form.treeMatches.Nodes(0).Text)
-                End Using
+                form.txtRegex.Text = Emails
+                Assert.False(window.Visible)
+                Assert.Equal("Matches (2 total)", form.treeMatches.Nodes(0).Text)
             End Sub)
     End Sub
 
     <Fact>
     Sub TimeExecutionReportsMilliseconds()
-        Run(Sub()
-                Using form = Open()
-                    form.txtSubject.Text = Target
-                    form.txtRegex.Text = Emails
-                    Dim message As String = Nothing
-                    Answer(AddressOf form.MenuItem3.PerformClick, Sub(box)
-                                                                      message = MessageText(box)
-                                                                      box.Close()
-                                                                  End Sub)
-                    Dim taken = Text.RegularExpressions.Regex.Match(message, "^Took (.+) milliseconds to find all matches\.$")
-                    Assert.True(taken.Success, message)
-                    Assert.True(Double.Parse(taken.Groups(1).Value) >= 0, message)
-                End Using
+        Run(Sub(form)
+                form.txtSubject.Text = Target
+                form.txtRegex.Text = Emails
+                Dim message = MessageText(LastDialog(AddressOf form.MenuItem3.PerformClick))
+                Dim taken = Text.RegularExpressions.Regex.Match(message, "^Took (.+) milliseconds to find all matches\.$")
+                Assert.True(taken.Success, message)
+                Assert.True(Double.Parse(taken.Groups(1).Value) >= 0, message)
             End Sub)
     End Sub
-
-    Private Shared Function Field(ByVal owner As Object, ByVal name As String) As Object
-        Return owner.GetType().GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(owner)
-    End Function
 End Class

@@ -3,11 +3,18 @@
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 Module Ui
-    Sub Run(ByVal body As Action)
+    ''' <summary>
+    ''' Shows frmRegex as Main creates it, so that its Load runs, and hands it to body.
+    ''' </summary>
+    Sub Run(ByVal body As Action(Of frmRegex))
         Dim failure As Exception = Nothing
         Dim thread As New Threading.Thread(Sub()
                                                Try
-                                                   body()
+                                                   Using form As New frmRegex
+                                                       form.Show()
+                                                       Application.DoEvents()
+                                                       body(form)
+                                                   End Using
                                                Catch ex As Exception
                                                    failure = ex
                                                End Try
@@ -17,16 +24,6 @@ Module Ui
         thread.Join()
         If failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(failure).Throw()
     End Sub
-
-    ''' <summary>
-    ''' Shows frmRegex as Main does, so that its Load runs.
-    ''' </summary>
-    Function Open() As frmRegex
-        Dim form As New frmRegex
-        form.Show()
-        Application.DoEvents()
-        Return form
-    End Function
 
     ''' <summary>
     ''' Runs action and hands each modal dialog it opens, in turn, to the next answer, which must
@@ -61,10 +58,26 @@ Module Ui
     End Sub
 
     ''' <summary>
+    ''' Runs action, answers the dialogs it opens before the last one, and closes and returns that.
+    ''' </summary>
+    Function LastDialog(ByVal action As Action, ByVal ParamArray before() As Action(Of Form)) As Form
+        Dim last As Form = Nothing
+        Answer(action, before.Concat({Sub(dialog As Form)
+                                          last = dialog
+                                          dialog.Close()
+                                      End Sub}).ToArray())
+        Return last
+    End Function
+
+    ''' <summary>
     ''' The text of a message box, which Mono paints rather than holding in a control.
     ''' </summary>
     Function MessageText(ByVal box As Form) As String
-        Return box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box)
+        Return NonPublic(box, "msgbox_text")
+    End Function
+
+    Function NonPublic(ByVal owner As Object, ByVal field As String) As Object
+        Return owner.GetType().GetField(field, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(owner)
     End Function
 
     ''' <summary>
@@ -79,10 +92,16 @@ Module Ui
                End Sub
     End Function
 
+    ''' <summary>
+    ''' Raises a control's event as a user's double-click or key would, through its On... method.
+    ''' </summary>
     Sub Raise(ByVal target As Control, ByVal handlerName As String, ByVal e As EventArgs)
         GetType(Control).GetMethod(handlerName, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, New Object() {e})
     End Sub
 
+    ''' <summary>
+    ''' The texts of all the tree's nodes, each before its children.
+    ''' </summary>
     Function Nodes(ByVal tree As TreeView) As List(Of String)
         Dim texts As New List(Of String)
         AddNodes(tree.Nodes, texts)
