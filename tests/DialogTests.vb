@@ -2,8 +2,8 @@ Public Class DialogTests
     <Fact>
     Sub ReplaceShowsTheReplacedText()
         Run(Sub(form)
-                form.txtSubject.Text = "joe@example and ann@test"
-                form.txtRegex.Text = "(\w+)@(\w+)"
+                form.txtSubject.Text = Target
+                form.txtRegex.Text = Emails
                 Dim shown As frmShow = LastDialog(AddressOf form.cmdReplace.PerformClick, Reply("$2 at $1"))
                 Assert.Equal("Results Of Replacement", shown.Text)
                 Assert.Equal("example at joe and test at ann", shown.txtResults.Text)
@@ -34,8 +34,8 @@ Public Class DialogTests
     Sub SaveAndRecallRestorePatternTargetAndOptions()
         Run(Sub(form)
                 Dim folder = DataFolder()
-                form.txtSubject.Text = "joe@example and ann@test"
-                form.txtRegex.Text = "(\w+)@(\w+)"
+                form.txtSubject.Text = Target
+                form.txtRegex.Text = Emails
                 form.chkInsensitive.Checked = True
                 form.chkDotAll.Checked = True
                 Save(form, "emails")
@@ -50,8 +50,8 @@ Public Class DialogTests
                                                                   Raise(list, "OnDoubleClick", EventArgs.Empty)
                                                               End Sub)
                 Assert.Equal({"emails"}, listed)
-                Assert.Equal("(\w+)@(\w+)", form.txtRegex.Text)
-                Assert.Equal("joe@example and ann@test", form.txtSubject.Text)
+                Assert.Equal(Emails, form.txtRegex.Text)
+                Assert.Equal(Target, form.txtSubject.Text)
                 Assert.Equal({True, False, False, True}, {form.chkInsensitive.Checked, form.chkExtended.Checked, form.chkMultiline.Checked, form.chkDotAll.Checked})
                 Assert.Equal("Matches (2 total)", form.treeMatches.Nodes(0).Text)
             End Sub)

@@ -1,7 +1,4 @@
 Public Class MatchingTests
-    Const Emails As String = "(\w+)@(\w+)"
-    Const Target As String = "joe@example and ann@test"
-
     <Fact>
     Sub StartShowsAnEmptyTree()
         Run(Sub(form)

@@ -3,6 +3,9 @@
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 Module Ui
+    Public Const Emails As String = "(\w+)@(\w+)"
+    Public Const Target As String = "joe@example and ann@test"
+
     ''' <summary>
     ''' Shows frmRegex as Main creates it, so that its Load runs, and hands it to body.
     ''' </summary>
