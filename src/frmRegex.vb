@@ -87,6 +87,7 @@ Public Class frmRegex
         oldss = txtSubject.SelectionStart
         TryForMatch()
         txtSubject.SelectionStart = oldss
+        txtSubject.SelectionLength = 0
     End Sub
 
     Private Sub cmdNextMatch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdNextMatch.Click
@@ -104,10 +105,14 @@ Public Class frmRegex
     End Sub
     Private Sub cmdFirstMatch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdFirstMatch.Click
         TryForMatch()
-        ' This resets match so that Next Match steps again from the first match.
-        match = System.Text.RegularExpressions.Regex.Match(txtSubject.Text, txtRegex.Text, reopt)
-        txtSubject.SelectionStart = match.Index
-        txtSubject.SelectionLength = match.Length
+        Try
+            ' This resets match so that Next Match steps again from the first match.
+            match = System.Text.RegularExpressions.Regex.Match(txtSubject.Text, txtRegex.Text, reopt)
+            txtSubject.SelectionStart = match.Index
+            txtSubject.SelectionLength = match.Length
+        Catch ex As Exception
+            ' A bad pattern is pointed out by the balloon that TryForMatch shows.
+        End Try
     End Sub
 
     Private Sub cmdReplace_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdReplace.Click
@@ -126,7 +131,12 @@ Public Class frmRegex
         frm.Text = "Results Of Replacement"
         ' Cancelling the input box returns an empty string, which removes every match.
         ' Substitutions such as $1 in the replacement are expanded.
-        frm.txtResults.Text = System.Text.RegularExpressions.Regex.Replace(txtSubject.Text, txtRegex.Text, replacement, reopt)
+        Try
+            frm.txtResults.Text = System.Text.RegularExpressions.Regex.Replace(txtSubject.Text, txtRegex.Text, replacement, reopt)
+        Catch ex As Exception
+            MsgBox(ex.Message, 48, "Bad Regular Expression")
+            Exit Sub
+        End Try
         frm.ShowDialog(Me)
     End Sub
 
@@ -146,7 +156,13 @@ Public Class frmRegex
 
         ' Text captured by groups in the pattern is also returned as separate elements of the
         ' split result.
-        Dim str() As String = System.Text.RegularExpressions.Regex.Split(txtSubject.Text, txtRegex.Text, reopt)
+        Dim str() As String
+        Try
+            str = System.Text.RegularExpressions.Regex.Split(txtSubject.Text, txtRegex.Text, reopt)
+        Catch ex As Exception
+            MsgBox(ex.Message, 48, "Bad Regular Expression")
+            Exit Sub
+        End Try
         For il = 0 To str.GetUpperBound(0)
             With frm.txtResults
                 .Text &= str(il).ToString & vbCrLf
@@ -199,7 +215,7 @@ Public Class frmRegex
         ClearTree()
         ' ClearTree leaves exactly one root node, so Nodes(0) is that node.
         treeMatches.Nodes(0).Remove()   'Remove initial "Matches" node. Replace it with a descriptive node
-        treeMatches.Nodes.Add("Matches (" & matches.Count.ToString & " total)")
+        Dim root As TreeNode = treeMatches.Nodes.Add("Matches (" & matches.Count.ToString & " total)")
 
         For intCount1 = 0 To matches.Count - 1
 
@@ -217,14 +233,17 @@ Public Class frmRegex
                     treeMatches.Nodes(0).Nodes(intCount1).Nodes(0).Nodes(Convert.ToInt16(intCount2 - 1)).Nodes.Add("Start: " & matches(intCount1).Groups(intCount2).Index.ToString)
                     treeMatches.Nodes(0).Nodes(intCount1).Nodes(0).Nodes(Convert.ToInt16(intCount2 - 1)).Nodes.Add("Length: " & matches(intCount1).Groups(intCount2).Length.ToString)
                     treeMatches.Nodes(0).Nodes(intCount1).Nodes(0).Nodes(Convert.ToInt16(intCount2 - 1)).Nodes.Add(Replace(matches(intCount1).Groups(intCount2).ToString, vbCrLf, "{CRLF}"))
-                    ' DoEvents lets the window repaint while a large tree is being built.
+                    ' DoEvents lets the window repaint while a large tree is being built. An edit
+                    ' handled meanwhile rebuilds the tree, and this pass then stops.
                     Application.DoEvents()
+                    If treeMatches.Nodes(0) IsNot root Then Exit Sub
                 Next
             End If
 
             treeMatches.Nodes(0).Nodes(intCount1).Nodes.Add(Replace(matches(intCount1).ToString, vbCrLf, "{CRLF}")) 'Add the text of the match to the subnode
             treeMatches.Nodes(0).Nodes(intCount1).Expand()
             Application.DoEvents()
+            If treeMatches.Nodes(0) IsNot root Then Exit Sub
         Next
         treeMatches.Nodes(0).Expand()
     End Sub
@@ -373,9 +392,16 @@ Public Class frmRegex
     End Sub
 
     Private Sub MenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem3.Click
-        t.Create()
-        matches = System.Text.RegularExpressions.Regex.Matches(txtSubject.Text, txtRegex.Text, reopt)
-        t.Kill()
+        Try
+            t.Create()
+            matches = System.Text.RegularExpressions.Regex.Matches(txtSubject.Text, txtRegex.Text, reopt)
+            ' The collection finds its matches only when read, so Count does the search inside the timing.
+            Dim found As Integer = matches.Count
+            t.Kill()
+        Catch ex As Exception
+            MsgBox(ex.Message, 48, "Bad Regular Expression")
+            Exit Sub
+        End Try
         MsgBox("Took " & t.Elapsed.ToString & " milliseconds to find all matches.", 64, "Timer")
     End Sub
 End Class

@@ -7,6 +7,8 @@ Public Class DialogTests
                 Dim shown As frmShow = LastDialog(AddressOf form.cmdReplace.PerformClick, Reply("$2 at $1"))
                 Assert.Equal("Results Of Replacement", shown.Text)
                 Assert.Equal("example at joe and test at ann", shown.txtResults.Text)
+                form.txtRegex.Text = BadPattern
+                Assert.Equal(ParserMessage(), MessageText(LastDialog(AddressOf form.cmdReplace.PerformClick, Reply("x"))))
             End Sub)
     End Sub
 
@@ -18,6 +20,8 @@ Public Class DialogTests
                 Dim shown As frmShow = LastDialog(AddressOf form.cmdSplit.PerformClick)
                 Assert.Equal("Results Of Split", shown.Text)
                 Assert.Equal({"a", "b", "c", ""}, shown.txtResults.Text.Split({vbCrLf}, StringSplitOptions.None))
+                form.txtRegex.Text = BadPattern
+                Assert.Equal(ParserMessage(), MessageText(LastDialog(AddressOf form.cmdSplit.PerformClick)))
             End Sub)
     End Sub
 

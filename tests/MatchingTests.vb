@@ -29,6 +29,11 @@ Public Class MatchingTests
                 form.txtRegex.Text = Emails
                 form.txtSubject.Text = Target
                 Assert.Equal("Matches (2 total)", form.treeMatches.Nodes(0).Text)
+                ' Typing at the start keeps the rest of the target.
+                form.txtSubject.SelectionStart = 0
+                form.txtSubject.SelectedText = "X"
+                form.txtSubject.SelectedText = "Y"
+                Assert.Equal("XY" & Target, form.txtSubject.Text)
             End Sub)
     End Sub
 
@@ -52,6 +57,9 @@ Public Class MatchingTests
                 form.txtRegex.Text = Emails
                 form.cmdNextMatch.PerformClick()
                 Assert.Equal("ann@test", form.txtSubject.SelectedText)
+                form.cmdFirstMatch.PerformClick()
+                Assert.Equal("joe@example", form.txtSubject.SelectedText)
+                form.txtRegex.Text = BadPattern
                 form.cmdFirstMatch.PerformClick()
                 Assert.Equal("joe@example", form.txtSubject.SelectedText)
             End Sub)
@@ -85,8 +93,7 @@ Public Class MatchingTests
     Sub BadPatternRaisesABalloonThatTheNextEditRemoves()
         Run(Sub(form)
                 form.txtSubject.Text = Target
-                form.txtRegex.Text = Emails & "["
-                Dim parserMessage = Assert.Throws(Of ArgumentException)(Function() New Text.RegularExpressions.Regex(Emails & "[")).Message
+                form.txtRegex.Text = BadPattern
                 Dim balloon = NonPublic(form, "b")
                 Dim tip As ToolTip = NonPublic(balloon, "tip")
                 Assert.Equal("Bad Regular Expression", tip.ToolTipTitle)
@@ -94,7 +101,7 @@ Public Class MatchingTests
                 Assert.True(tip.IsBalloon)
                 Dim window As Control = NonPublic(tip, "tooltip_window")
                 Assert.True(window.Visible)
-                Assert.Equal(parserMessage, window.Text)
+                Assert.Equal(ParserMessage(), window.Text)
                 Assert.Equal({"Matches"}, Nodes(form.treeMatches))
 
                 form.txtRegex.Text = Emails
@@ -112,6 +119,21 @@ Public Class MatchingTests
                 Dim taken = Text.RegularExpressions.Regex.Match(message, "^Took (.+) milliseconds to find all matches\.$")
                 Assert.True(taken.Success, message)
                 Assert.True(Double.Parse(taken.Groups(1).Value) >= 0, message)
+
+                ' The time covers the search itself, so a long target reports about as long as the same search here.
+                form.txtRegex.Text = ""
+                form.txtSubject.Text = String.Join(vbCrLf, Enumerable.Repeat(Target, 5000))
+                form.mnuRealTimeMatching.PerformClick()
+                form.txtRegex.Text = Emails
+                message = MessageText(LastDialog(AddressOf form.MenuItem3.PerformClick))
+                Dim search = Diagnostics.Stopwatch.StartNew()
+                Text.RegularExpressions.Regex.Matches(form.txtSubject.Text, Emails).Count.ToString()
+                search.Stop()
+                taken = Text.RegularExpressions.Regex.Match(message, "^Took (.+) milliseconds")
+                Assert.True(Double.Parse(taken.Groups(1).Value) > search.Elapsed.TotalMilliseconds / 5, message & " vs " & search.Elapsed.TotalMilliseconds)
+
+                form.txtRegex.Text = BadPattern
+                Assert.Equal(ParserMessage(), MessageText(LastDialog(AddressOf form.MenuItem3.PerformClick)))
             End Sub)
     End Sub
 End Class

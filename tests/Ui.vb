@@ -5,6 +5,14 @@
 Module Ui
     Public Const Emails As String = "(\w+)@(\w+)"
     Public Const Target As String = "joe@example and ann@test"
+    Public Const BadPattern As String = Emails & "["
+
+    ''' <summary>
+    ''' The parser's message for BadPattern.
+    ''' </summary>
+    Function ParserMessage() As String
+        Return Assert.Throws(Of ArgumentException)(Function() New Text.RegularExpressions.Regex(BadPattern)).Message
+    End Function
 
     ''' <summary>
     ''' Shows frmRegex as Main creates it, so that its Load runs, and hands it to body.
