@@ -15,6 +15,8 @@ Public Class frmRecall
         ' Cleared so that closing without a double-click leaves no selection.
         selectedRegex = ""
         Dim strFile As String
+        ' The folder is made by the first save, so until then the list stays empty.
+        If Not IO.Directory.Exists(AppDataDir) Then Exit Sub
         For Each strFile In IO.Directory.GetFiles(AppDataDir)
             ' This is a case-sensitive match on the last six characters, so "C:\Data\abc.regex" is
             ' listed as "abc".

@@ -38,6 +38,13 @@ Public Class DialogTests
     Sub SaveAndRecallRestorePatternTargetAndOptions()
         Run(Sub(form)
                 Dim folder = DataFolder()
+                Dim listed As Object() = Nothing
+                ' Before the first save there is no folder, and nothing is listed.
+                Answer(AddressOf form.MenuItem6.PerformClick, Sub(recall)
+                                                                  listed = CType(recall, frmRecall).ListBox1.Items.Cast(Of Object).ToArray()
+                                                                  recall.Close()
+                                                              End Sub)
+                Assert.Empty(listed)
                 form.txtSubject.Text = Target
                 form.txtRegex.Text = Emails
                 form.chkInsensitive.Checked = True
@@ -46,7 +53,6 @@ Public Class DialogTests
                 Assert.Equal("REOPTS=9", IO.File.ReadAllLines(folder & "emails.regex")(0))
 
                 form.mnuNew.PerformClick()
-                Dim listed As Object() = Nothing
                 Answer(AddressOf form.MenuItem6.PerformClick, Sub(recall)
                                                                   Dim list = CType(recall, frmRecall).ListBox1
                                                                   listed = list.Items.Cast(Of Object).ToArray()
