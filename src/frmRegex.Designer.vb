@@ -34,17 +34,17 @@ Partial Class frmRegex
     Friend WithEvents cmdSplit As System.Windows.Forms.Button
     Friend WithEvents ttRealTime As System.Windows.Forms.ToolTip
     Friend WithEvents MainMenu1 As System.Windows.Forms.MainMenu
-    Friend WithEvents MenuItem1 As System.Windows.Forms.MenuItem
-    Friend WithEvents MenuItem4 As System.Windows.Forms.MenuItem
-    Friend WithEvents MenuItem5 As System.Windows.Forms.MenuItem
-    Friend WithEvents MenuItem6 As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuFile As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuEdit As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuSaveRegex As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuRecallSavedRegex As System.Windows.Forms.MenuItem
     Friend WithEvents mnuRealTimeMatching As System.Windows.Forms.MenuItem
     Friend WithEvents mnuExit As System.Windows.Forms.MenuItem
     Friend WithEvents mnuNew As System.Windows.Forms.MenuItem
-    Friend WithEvents MenuItem2 As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuHelp As System.Windows.Forms.MenuItem
     Friend WithEvents mnuAbout As System.Windows.Forms.MenuItem
     Friend WithEvents txtSubject As System.Windows.Forms.TextBox
-    Friend WithEvents MenuItem3 As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuTimeExecution As System.Windows.Forms.MenuItem
 
     'NOTE: The following procedure is required by the Windows Form Designer
     'It can be modified using the Windows Form Designer.  
@@ -73,17 +73,17 @@ Partial Class frmRegex
         Me.cmdSplit = New System.Windows.Forms.Button
         Me.ttRealTime = New System.Windows.Forms.ToolTip(Me.components)
         Me.MainMenu1 = New System.Windows.Forms.MainMenu
-        Me.MenuItem1 = New System.Windows.Forms.MenuItem
+        Me.mnuFile = New System.Windows.Forms.MenuItem
         Me.mnuNew = New System.Windows.Forms.MenuItem
         Me.mnuExit = New System.Windows.Forms.MenuItem
-        Me.MenuItem4 = New System.Windows.Forms.MenuItem
-        Me.MenuItem5 = New System.Windows.Forms.MenuItem
-        Me.MenuItem6 = New System.Windows.Forms.MenuItem
+        Me.mnuEdit = New System.Windows.Forms.MenuItem
+        Me.mnuSaveRegex = New System.Windows.Forms.MenuItem
+        Me.mnuRecallSavedRegex = New System.Windows.Forms.MenuItem
         Me.mnuRealTimeMatching = New System.Windows.Forms.MenuItem
-        Me.MenuItem2 = New System.Windows.Forms.MenuItem
+        Me.mnuHelp = New System.Windows.Forms.MenuItem
         Me.mnuAbout = New System.Windows.Forms.MenuItem
         Me.txtSubject = New System.Windows.Forms.TextBox
-        Me.MenuItem3 = New System.Windows.Forms.MenuItem
+        Me.mnuTimeExecution = New System.Windows.Forms.MenuItem
         Me.GroupBox1.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -219,13 +219,13 @@ Partial Class frmRegex
         '
         'MainMenu1
         '
-        Me.MainMenu1.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MenuItem1, Me.MenuItem4, Me.MenuItem2})
+        Me.MainMenu1.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuFile, Me.mnuEdit, Me.mnuHelp})
         '
-        'MenuItem1
+        'mnuFile
         '
-        Me.MenuItem1.Index = 0
-        Me.MenuItem1.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuNew, Me.mnuExit})
-        Me.MenuItem1.Text = "File"
+        Me.mnuFile.Index = 0
+        Me.mnuFile.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuNew, Me.mnuExit})
+        Me.mnuFile.Text = "File"
         '
         'mnuNew
         '
@@ -237,21 +237,21 @@ Partial Class frmRegex
         Me.mnuExit.Index = 1
         Me.mnuExit.Text = "Exit Program"
         '
-        'MenuItem4
+        'mnuEdit
         '
-        Me.MenuItem4.Index = 1
-        Me.MenuItem4.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MenuItem5, Me.MenuItem6, Me.mnuRealTimeMatching, Me.MenuItem3})
-        Me.MenuItem4.Text = "Edit"
+        Me.mnuEdit.Index = 1
+        Me.mnuEdit.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuSaveRegex, Me.mnuRecallSavedRegex, Me.mnuRealTimeMatching, Me.mnuTimeExecution})
+        Me.mnuEdit.Text = "Edit"
         '
-        'MenuItem5
+        'mnuSaveRegex
         '
-        Me.MenuItem5.Index = 0
-        Me.MenuItem5.Text = "Save Regex"
+        Me.mnuSaveRegex.Index = 0
+        Me.mnuSaveRegex.Text = "Save Regex"
         '
-        'MenuItem6
+        'mnuRecallSavedRegex
         '
-        Me.MenuItem6.Index = 1
-        Me.MenuItem6.Text = "Recall Saved Regex"
+        Me.mnuRecallSavedRegex.Index = 1
+        Me.mnuRecallSavedRegex.Text = "Recall Saved Regex"
         '
         'mnuRealTimeMatching
         '
@@ -259,11 +259,11 @@ Partial Class frmRegex
         Me.mnuRealTimeMatching.Index = 2
         Me.mnuRealTimeMatching.Text = "Real Time Matching"
         '
-        'MenuItem2
+        'mnuHelp
         '
-        Me.MenuItem2.Index = 2
-        Me.MenuItem2.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuAbout})
-        Me.MenuItem2.Text = "Help"
+        Me.mnuHelp.Index = 2
+        Me.mnuHelp.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuAbout})
+        Me.mnuHelp.Text = "Help"
         '
         'mnuAbout
         '
@@ -282,10 +282,10 @@ Partial Class frmRegex
         Me.txtSubject.TabIndex = 5
         Me.txtSubject.Text = ""
         '
-        'MenuItem3
+        'mnuTimeExecution
         '
-        Me.MenuItem3.Index = 3
-        Me.MenuItem3.Text = "Time Execution"
+        Me.mnuTimeExecution.Index = 3
+        Me.mnuTimeExecution.Text = "Time Execution"
         '
         'frmRegex
         '

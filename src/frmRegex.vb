@@ -268,7 +268,7 @@ Public Class frmRegex
     Private Sub mnuExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuExit.Click
         End
     End Sub
-    Private Sub MenuItem5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem5.Click
+    Private Sub mnuSaveRegex_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSaveRegex.Click
         ' InputBox returns an empty string on cancel, which aborts the save.
         Dim fname As String = InputBox("Enter a name for the regular expression", "Save Regex", lastSavedName)
         If fname = "" Then Exit Sub
@@ -311,7 +311,7 @@ Public Class frmRegex
         End Try
     End Sub
 
-    Private Sub MenuItem6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem6.Click
+    Private Sub mnuRecallSavedRegex_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuRecallSavedRegex.Click
         Dim frm As New frmRecall
         frm.ShowDialog(Me)
         ' An empty selectedRegex means nothing was chosen, so loading is skipped.
@@ -391,7 +391,7 @@ Public Class frmRegex
         MsgBox("Visual Regexps Version 1.5" & vbCrLf & "Author: Sample Author" & vbCrLf & "Website: www.regextool.example" & vbCrLf & "Copyright: 2005 Sample Author", 64, "About")
     End Sub
 
-    Private Sub MenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem3.Click
+    Private Sub mnuTimeExecution_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuTimeExecution.Click
         Try
             t.Create()
             matches = System.Text.RegularExpressions.Regex.Matches(txtSubject.Text, txtRegex.Text, reopt)

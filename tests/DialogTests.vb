@@ -40,10 +40,10 @@ Public Class DialogTests
                 Dim folder = DataFolder()
                 Dim listed As Object() = Nothing
                 ' Before the first save there is no folder, and nothing is listed.
-                Answer(AddressOf form.MenuItem6.PerformClick, Sub(recall)
-                                                                  listed = CType(recall, frmRecall).ListBox1.Items.Cast(Of Object).ToArray()
-                                                                  recall.Close()
-                                                              End Sub)
+                Answer(AddressOf form.mnuRecallSavedRegex.PerformClick, Sub(recall)
+                                                                            listed = CType(recall, frmRecall).ListBox1.Items.Cast(Of Object).ToArray()
+                                                                            recall.Close()
+                                                                        End Sub)
                 Assert.Empty(listed)
                 form.txtSubject.Text = Target
                 form.txtRegex.Text = Emails
@@ -53,12 +53,12 @@ Public Class DialogTests
                 Assert.Equal("REOPTS=9", IO.File.ReadAllLines(folder & "emails.regex")(0))
 
                 form.mnuNew.PerformClick()
-                Answer(AddressOf form.MenuItem6.PerformClick, Sub(recall)
-                                                                  Dim list = CType(recall, frmRecall).ListBox1
-                                                                  listed = list.Items.Cast(Of Object).ToArray()
-                                                                  list.SelectedIndex = 0
-                                                                  Raise(list, "OnDoubleClick", EventArgs.Empty)
-                                                              End Sub)
+                Answer(AddressOf form.mnuRecallSavedRegex.PerformClick, Sub(recall)
+                                                                            Dim list = CType(recall, frmRecall).ListBox1
+                                                                            listed = list.Items.Cast(Of Object).ToArray()
+                                                                            list.SelectedIndex = 0
+                                                                            Raise(list, "OnDoubleClick", EventArgs.Empty)
+                                                                        End Sub)
                 Assert.Equal({"emails"}, listed)
                 Assert.Equal(Emails, form.txtRegex.Text)
                 Assert.Equal(Target, form.txtSubject.Text)
@@ -75,13 +75,13 @@ Public Class DialogTests
                 Save(form, "gone")
                 form.mnuNew.PerformClick()
                 Dim left As Integer = -1
-                Answer(AddressOf form.MenuItem6.PerformClick, Sub(recall)
-                                                                  Dim list = CType(recall, frmRecall).ListBox1
-                                                                  list.SelectedIndex = 0
-                                                                  Raise(list, "OnKeyUp", New KeyEventArgs(Keys.Delete))
-                                                                  left = list.Items.Count
-                                                                  recall.Close()
-                                                              End Sub)
+                Answer(AddressOf form.mnuRecallSavedRegex.PerformClick, Sub(recall)
+                                                                            Dim list = CType(recall, frmRecall).ListBox1
+                                                                            list.SelectedIndex = 0
+                                                                            Raise(list, "OnKeyUp", New KeyEventArgs(Keys.Delete))
+                                                                            left = list.Items.Count
+                                                                            recall.Close()
+                                                                        End Sub)
                 Assert.Equal(0, left)
                 Assert.False(IO.File.Exists(folder & "gone.regex"))
                 Assert.Equal("", form.txtRegex.Text)
@@ -97,6 +97,6 @@ Public Class DialogTests
     End Function
 
     Private Shared Sub Save(ByVal form As frmRegex, ByVal name As String)
-        Assert.Equal("Successfully Saved Regular Expression", MessageText(LastDialog(AddressOf form.MenuItem5.PerformClick, Reply(name))))
+        Assert.Equal("Successfully Saved Regular Expression", MessageText(LastDialog(AddressOf form.mnuSaveRegex.PerformClick, Reply(name))))
     End Sub
 End Class

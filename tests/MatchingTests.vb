@@ -115,7 +115,7 @@ Public Class MatchingTests
         Run(Sub(form)
                 form.txtSubject.Text = Target
                 form.txtRegex.Text = Emails
-                Dim message = MessageText(LastDialog(AddressOf form.MenuItem3.PerformClick))
+                Dim message = MessageText(LastDialog(AddressOf form.mnuTimeExecution.PerformClick))
                 Dim taken = Text.RegularExpressions.Regex.Match(message, "^Took (.+) milliseconds to find all matches\.$")
                 Assert.True(taken.Success, message)
                 Assert.True(Double.Parse(taken.Groups(1).Value) >= 0, message)
@@ -125,7 +125,7 @@ Public Class MatchingTests
                 form.txtSubject.Text = String.Join(vbCrLf, Enumerable.Repeat(Target, 5000))
                 form.mnuRealTimeMatching.PerformClick()
                 form.txtRegex.Text = Emails
-                message = MessageText(LastDialog(AddressOf form.MenuItem3.PerformClick))
+                message = MessageText(LastDialog(AddressOf form.mnuTimeExecution.PerformClick))
                 Dim search = Diagnostics.Stopwatch.StartNew()
                 Text.RegularExpressions.Regex.Matches(form.txtSubject.Text, Emails).Count.ToString()
                 search.Stop()
@@ -133,7 +133,7 @@ Public Class MatchingTests
                 Assert.True(Double.Parse(taken.Groups(1).Value) > search.Elapsed.TotalMilliseconds / 5, message & " vs " & search.Elapsed.TotalMilliseconds)
 
                 form.txtRegex.Text = BadPattern
-                Assert.Equal(ParserMessage(), MessageText(LastDialog(AddressOf form.MenuItem3.PerformClick)))
+                Assert.Equal(ParserMessage(), MessageText(LastDialog(AddressOf form.mnuTimeExecution.PerformClick)))
             End Sub)
     End Sub
 End Class
