@@ -32,7 +32,7 @@ Public Class frmRegex
     Private Sub frmRegex_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ClearTree()
         ' The trailing backslash lets file names be appended directly.
-        Consts.AppDataDir = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData).ToString & "\Visual Regexps\"
+        Consts.AppDataDir = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData).ToString & "\" & Consts.AppFolder & "\"
         t.Create()  'Start the timer
         t.Kill()    'Immediately stop it.  We just wanted a reference for speed
     End Sub
@@ -117,12 +117,12 @@ Public Class frmRegex
 
     Private Sub cmdReplace_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdReplace.Click
         If txtRegex.Text = "" Then
-            MsgBox("Please create a regular expression first!", 48, "Error")
+            MsgBox("Please create a regular expression first!", vbExclamation, "Error")
             Exit Sub
         End If
 
         If txtSubject.Text = "" Then
-            MsgBox("Please enter a target string to search in first!", 48, "Error")
+            MsgBox("Please enter a target string to search in first!", vbExclamation, "Error")
             Exit Sub
         End If
 
@@ -134,7 +134,7 @@ Public Class frmRegex
         Try
             frm.txtResults.Text = System.Text.RegularExpressions.Regex.Replace(txtSubject.Text, txtRegex.Text, replacement, reopt)
         Catch ex As Exception
-            MsgBox(ex.Message, 48, "Bad Regular Expression")
+            MsgBox(ex.Message, vbExclamation, "Bad Regular Expression")
             Exit Sub
         End Try
         frm.ShowDialog(Me)
@@ -142,12 +142,12 @@ Public Class frmRegex
 
     Private Sub cmdSplit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSplit.Click
         If txtRegex.Text = "" Then
-            MsgBox("Please create a regular expression first!", 48, "Error")
+            MsgBox("Please create a regular expression first!", vbExclamation, "Error")
             Exit Sub
         End If
 
         If txtSubject.Text = "" Then
-            MsgBox("Please enter a target string to search in first!", 48, "Error")
+            MsgBox("Please enter a target string to search in first!", vbExclamation, "Error")
             Exit Sub
         End If
         Dim frm As New frmShow
@@ -160,7 +160,7 @@ Public Class frmRegex
         Try
             str = System.Text.RegularExpressions.Regex.Split(txtSubject.Text, txtRegex.Text, reopt)
         Catch ex As Exception
-            MsgBox(ex.Message, 48, "Bad Regular Expression")
+            MsgBox(ex.Message, vbExclamation, "Bad Regular Expression")
             Exit Sub
         End Try
         For il = 0 To str.GetUpperBound(0)
@@ -278,7 +278,7 @@ Public Class frmRegex
             Try
                 System.IO.Directory.CreateDirectory(Consts.AppDataDir) 'If not, create it
             Catch ex As Exception
-                MsgBox("Unable to create data folder " & Consts.AppDataDir & " for data storage.", 16, "Error")
+                MsgBox("Unable to create data folder " & Consts.AppDataDir & " for data storage.", vbCritical, "Error")
                 Exit Sub
             End Try
         End If
@@ -287,10 +287,10 @@ Public Class frmRegex
         Dim reoptInt As Integer
         ' These bits are the file's own numbering, not RegexOptions values, and must match the
         ' tests in LoadRegex. For example, case insensitive plus multiline is saved as 5.
-        If chkInsensitive.Checked Then reoptInt += 1 'Add 1 if we are case insensitive
-        If chkExtended.Checked Then reoptInt += 2 'Add 2 if we are extended
-        If chkMultiline.Checked Then reoptInt += 4  'Add 4 if we are multiline
-        If chkDotAll.Checked Then reoptInt += 8 'Add 8 if we match . with all
+        If chkInsensitive.Checked Then reoptInt += Consts.REOPT_NOCASE 'Add 1 if we are case insensitive
+        If chkExtended.Checked Then reoptInt += Consts.REOPT_EXTENDED 'Add 2 if we are extended
+        If chkMultiline.Checked Then reoptInt += Consts.REOPT_MULTILINE 'Add 4 if we are multiline
+        If chkDotAll.Checked Then reoptInt += Consts.REOPT_DOTALL 'Add 8 if we match . with all
 
         Try
             'Write the file
@@ -305,9 +305,9 @@ Public Class frmRegex
             f.Write(txtSubject.Text & vbCrLf)
             f.WriteLine("--END DATA--") 'End the subject
             f.Close()
-            MsgBox("Successfully Saved Regular Expression", 64, "Saved")
+            MsgBox("Successfully Saved Regular Expression", vbInformation, "Saved")
         Catch ex As Exception
-            MsgBox("Unable to write to file " & Consts.AppDataDir & fname & ".regex", 16, "Error")
+            MsgBox("Unable to write to file " & Consts.AppDataDir & fname & ".regex", vbCritical, "Error")
         End Try
     End Sub
 
@@ -329,7 +329,7 @@ Public Class frmRegex
             contents = reader.ReadToEnd
             reader.Close()
         Catch ex As Exception
-            MsgBox("Unable to open file for reading", 16, "Error")
+            MsgBox("Unable to open file for reading", vbCritical, "Error")
             Exit Sub
         End Try
 
@@ -343,12 +343,12 @@ Public Class frmRegex
             reoptnum = Convert.ToInt16(m.Groups(1).ToString)
             ' Setting Checked raises CheckedChanged, which adds the flag to reopt and rematches.
             ' uncheckAll runs first so flags from the previous expression do not carry over.
-            If reoptnum And 1 Then chkInsensitive.Checked = True
-            If reoptnum And 2 Then chkExtended.Checked = True
-            If reoptnum And 4 Then chkMultiline.Checked = True
-            If reoptnum And 8 Then chkDotAll.Checked = True
+            If reoptnum And Consts.REOPT_NOCASE Then chkInsensitive.Checked = True
+            If reoptnum And Consts.REOPT_EXTENDED Then chkExtended.Checked = True
+            If reoptnum And Consts.REOPT_MULTILINE Then chkMultiline.Checked = True
+            If reoptnum And Consts.REOPT_DOTALL Then chkDotAll.Checked = True
         Else
-            MsgBox("Unable to find regular expression options in saved file.", 16, "Error")
+            MsgBox("Unable to find regular expression options in saved file.", vbCritical, "Error")
         End If
 
         ' The lazy group stops at the first end marker. The \s on each side takes one character of
@@ -359,7 +359,7 @@ Public Class frmRegex
             m = re.Match(contents)
             txtRegex.Text = m.Groups(1).ToString.Trim
         Else
-            MsgBox("Unabe to find regular expression in saved file.", 16, "Error")
+            MsgBox("Unabe to find regular expression in saved file.", vbCritical, "Error")
         End If
 
         re = New System.Text.RegularExpressions.Regex("--BEGIN DATA--\s(.*?)\s--END DATA--", System.Text.RegularExpressions.RegexOptions.Singleline) 'Parse the regex subject
@@ -388,7 +388,7 @@ Public Class frmRegex
     End Sub
 
     Private Sub mnuAbout_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAbout.Click
-        MsgBox("Visual Regexps Version 1.5" & vbCrLf & "Author: Sample Author" & vbCrLf & "Website: www.regextool.example" & vbCrLf & "Copyright: 2005 Sample Author", 64, "About")
+        MsgBox("Visual Regexps Version 1.5" & vbCrLf & "Author: Sample Author" & vbCrLf & "Website: www.regextool.example" & vbCrLf & "Copyright: 2005 Sample Author", vbInformation, "About")
     End Sub
 
     Private Sub mnuTimeExecution_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuTimeExecution.Click
@@ -399,9 +399,9 @@ Public Class frmRegex
             Dim found As Integer = matches.Count
             t.Kill()
         Catch ex As Exception
-            MsgBox(ex.Message, 48, "Bad Regular Expression")
+            MsgBox(ex.Message, vbExclamation, "Bad Regular Expression")
             Exit Sub
         End Try
-        MsgBox("Took " & t.Elapsed.ToString & " milliseconds to find all matches.", 64, "Timer")
+        MsgBox("Took " & t.Elapsed.ToString & " milliseconds to find all matches.", vbInformation, "Timer")
     End Sub
 End Class
