@@ -17,7 +17,6 @@ Public Class frmRegex
         'Add any initialization after the InitializeComponent() call
     End Sub
 
-    Private re As New System.Text.RegularExpressions.Regex("a")
     Private reopt As New System.Text.RegularExpressions.RegexOptions
     Private match As System.Text.RegularExpressions.Match
     Private matches As System.Text.RegularExpressions.MatchCollection
@@ -32,7 +31,7 @@ Public Class frmRegex
     Private Sub frmRegex_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ClearTree()
         ' The trailing backslash lets file names be appended directly.
-        Consts.AppDataDir = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData).ToString & "\" & Consts.AppFolder & "\"
+        Consts.AppDataDir = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\" & Consts.AppFolder & "\"
         t.Create()  'Start the timer
         t.Kill()    'Immediately stop it.  We just wanted a reference for speed
     End Sub
@@ -165,7 +164,7 @@ Public Class frmRegex
         End Try
         For il = 0 To str.GetUpperBound(0)
             With frm.txtResults
-                .Text &= str(il).ToString & vbCrLf
+                .Text &= str(il) & vbCrLf
             End With
         Next
         frm.ShowDialog(Me)
@@ -230,9 +229,9 @@ Public Class frmRegex
                     ' its match node.
                     treeMatches.Nodes(0).Nodes(intCount1).Nodes(0).Nodes.Add("Submatch " & intCount2.ToString)  'intCount2 is the current submatch group
                     ' Submatch nodes are zero-based while groups start at 1, hence intCount2 - 1.
-                    treeMatches.Nodes(0).Nodes(intCount1).Nodes(0).Nodes(Convert.ToInt16(intCount2 - 1)).Nodes.Add("Start: " & matches(intCount1).Groups(intCount2).Index.ToString)
-                    treeMatches.Nodes(0).Nodes(intCount1).Nodes(0).Nodes(Convert.ToInt16(intCount2 - 1)).Nodes.Add("Length: " & matches(intCount1).Groups(intCount2).Length.ToString)
-                    treeMatches.Nodes(0).Nodes(intCount1).Nodes(0).Nodes(Convert.ToInt16(intCount2 - 1)).Nodes.Add(Replace(matches(intCount1).Groups(intCount2).ToString, vbCrLf, "{CRLF}"))
+                    treeMatches.Nodes(0).Nodes(intCount1).Nodes(0).Nodes(intCount2 - 1).Nodes.Add("Start: " & matches(intCount1).Groups(intCount2).Index.ToString)
+                    treeMatches.Nodes(0).Nodes(intCount1).Nodes(0).Nodes(intCount2 - 1).Nodes.Add("Length: " & matches(intCount1).Groups(intCount2).Length.ToString)
+                    treeMatches.Nodes(0).Nodes(intCount1).Nodes(0).Nodes(intCount2 - 1).Nodes.Add(Replace(matches(intCount1).Groups(intCount2).ToString, vbCrLf, "{CRLF}"))
                     ' DoEvents lets the window repaint while a large tree is being built. An edit
                     ' handled meanwhile rebuilds the tree, and this pass then stops.
                     Application.DoEvents()
